@@ -1,6 +1,6 @@
 Module ValiableAndConstModule
-    Public WindowMode As Integer
-    Public sTitle As String
+    Public WindowMode As Integer = DTRUE
+    Public sTitle As String = "NigeroMailko"
     '↑変数宣言
 
     Public Const SCREEN_X As Integer = 80
