@@ -17,21 +17,21 @@ Module OnigiriModule
         ' Each ball starts on the edge opposite its direction, e.g. an up-mover starts at y 448.
         ' Random x spans 80 to 528 and random y spans 0 to 448.
         Select Case vDir
-            Case 0
-                vX = 80 + DX.GetRand(448)
+            Case DIR_UP
+                vX = SCREEN_X + DX.GetRand(448)
                 vY = 448
                 oOnigiri(vID) = New Onigiri(vX, vY, vDir)
-            Case 1
-                vX = 80 + DX.GetRand(448)
-                vY = 0
+            Case DIR_DOWN
+                vX = SCREEN_X + DX.GetRand(448)
+                vY = SCREEN_Y
                 oOnigiri(vID) = New Onigiri(vX, vY, vDir)
-            Case 2
+            Case DIR_LEFT
                 vX = 528
-                vY = 0 + DX.GetRand(448)
+                vY = SCREEN_Y + DX.GetRand(448)
                 oOnigiri(vID) = New Onigiri(vX, vY, vDir)
-            Case 3
-                vX = 80
-                vY = 0 + DX.GetRand(448)
+            Case DIR_RIGHT
+                vX = SCREEN_X
+                vY = SCREEN_Y + DX.GetRand(448)
                 oOnigiri(vID) = New Onigiri(vX, vY, vDir)
         End Select
     End Sub

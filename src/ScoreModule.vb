@@ -25,7 +25,7 @@ Module ScoreModule
     End Sub
 
     Public Sub ScoreDraw()
-        DX.DrawString(5 + 80, 5, "すこあ:" & Str(vScore), DX.GetColor(255, 255, 255))
+        DX.DrawString(5 + SCREEN_X, 5, "すこあ:" & Str(vScore), DX.GetColor(255, 255, 255))
     End Sub
 
     Public Function Score() As Integer

@@ -29,8 +29,7 @@ Module ValiableAndConstModule
     Public Const FUNC_QUIT As Integer = 600
 
     ''' <summary>
-    ''' The order must match the vVecX/vVecY tables in Onigiri.MoveEx and the direction cases in
-    ''' OnigiriCreate.
+    ''' The order must match the vVecX/vVecY tables in Onigiri.MoveEx.
     ''' </summary>
     Public Const DIR_UP As Integer = 0
     Public Const DIR_DOWN As Integer = 1
