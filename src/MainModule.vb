@@ -38,7 +38,7 @@ Module MainModule
 
             DX.ScreenFlip()
 
-            If CheckQuit() = 1 Then
+            If CheckQuit() = DTRUE Then
                 Exit While
             End If
         End While
@@ -67,7 +67,7 @@ Module MainModule
     Sub Title()
         Graph_DrawTitle()
 
-        If Stick().Start = 1 Then
+        If Stick().Start = DTRUE Then
             Func = FUNC_PLAYINIT
         End If
 

@@ -7,8 +7,8 @@ Public Class Onigiri : Inherits Sprite
         X = pX
         Y = pY
         fDir = pDir
-        ' Revise 0 makes Move flag Out at the screen edge instead of clamping.
-        Revise = 0
+        ' Revise DFALSE makes Move flag Out at the screen edge instead of clamping.
+        Revise = DFALSE
     End Sub
 
     ''' <summary>

@@ -53,7 +53,7 @@ Module OnigiriModule
             If OnigiriExists(vLoop) Then
                 oOnigiri(vLoop).MoveEx()
                 ' Erasing out-of-screen balls frees their slots for OnigiriID to reuse.
-                If oOnigiri(vLoop).Out = 1 Then
+                If oOnigiri(vLoop).Out = DTRUE Then
                     OnigiriErase(vLoop)
                 End If
                 ' Checked again because the slot may have just been erased.
